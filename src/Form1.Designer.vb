@@ -53,6 +53,7 @@ Partial Class Form1
         Me.lblCode.Size = New System.Drawing.Size(116, 31)
         Me.lblCode.TabIndex = 1
         Me.lblCode.Text = "Label1"
+        Me.lblCode.UseMnemonic = False
         '
         'btnCopy
         '
@@ -88,6 +89,7 @@ Partial Class Form1
         Me.lblPhonetic.Size = New System.Drawing.Size(535, 56)
         Me.lblPhonetic.TabIndex = 4
         Me.lblPhonetic.Text = "phonetic"
+        Me.lblPhonetic.UseMnemonic = False
         '
         'ComboBox1
         '
