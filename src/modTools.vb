@@ -22,22 +22,24 @@ Module modTools
                 'Do not update the icon if it does not exist.
                 If Not File.Exists(sIcon) Then Exit Sub
 
-                Dim oReg As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Uninstall")
-                If oReg Is Nothing Then Exit Sub
+                Using oReg As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Uninstall")
+                    If oReg Is Nothing Then Exit Sub
 
-                ' Only the first entry whose DisplayName is exactly "MyProductName" gets the icon.
-                ' Any error opening or writing a subkey lands in the Catch and is shown as text.
-                For Each sSubKey As String In oReg.GetSubKeyNames
-                    Dim oKey As RegistryKey = oReg.OpenSubKey(sSubKey, True)
-                    Dim oName As Object = oKey.GetValue("DisplayName")
+                    ' Only the first entry whose DisplayName is exactly "MyProductName" gets the icon.
+                    ' Any error opening or writing a subkey lands in the Catch and is shown as text.
+                    For Each sSubKey As String In oReg.GetSubKeyNames
+                        Using oKey As RegistryKey = oReg.OpenSubKey(sSubKey, True)
+                            Dim oName As Object = oKey.GetValue("DisplayName")
 
-                    If Not oName Is Nothing Then
-                        If oName.ToString = "MyProductName" Then
-                            oKey.SetValue("DisplayIcon", sIcon)
-                            Exit For
-                        End If
-                    End If
-                Next sSubKey
+                            If Not oName Is Nothing Then
+                                If oName.ToString = "MyProductName" Then
+                                    oKey.SetValue("DisplayIcon", sIcon)
+                                    Exit For
+                                End If
+                            End If
+                        End Using
+                    Next sSubKey
+                End Using
 
             Catch eX As Exception
                 MessageBox.Show(eX.ToString)

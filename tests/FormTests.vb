@@ -113,17 +113,14 @@ Public Class FormTests
         Using key = Registry.CurrentUser.CreateSubKey(keyPath)
             key.SetValue("DisplayName", "MyProductName")
         End Using
-        Dim child = Process.Start(New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False})
+        Dim child = Process.Start(New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Try
-            Dim icon As Object = Nothing
-            For i = 1 To 60
-                Threading.Thread.Sleep(500)
-                Using key = Registry.CurrentUser.OpenSubKey(keyPath)
-                    icon = key.GetValue("DisplayIcon")
-                End Using
-                If icon IsNot Nothing Then Exit For
-            Next
-            Assert.Equal(Path.Combine(Path.GetDirectoryName(exe), "favicon.ico"), icon)
+            ' SetAppWizIcon runs before Form1_Load starts App Center, and a key it leaves open is stored only later.
+            Dim started = Threading.Tasks.Task.Run(Function() child.StandardOutput.ReadLine())
+            Assert.True(started.Wait(30000))
+            Using key = Registry.CurrentUser.OpenSubKey(keyPath)
+                Assert.Equal(Path.Combine(Path.GetDirectoryName(exe), "favicon.ico"), key.GetValue("DisplayIcon"))
+            End Using
         Finally
             child.Kill()
             File.Delete(exe & ".manifest")
