@@ -157,7 +157,7 @@ Public Class Form1
             ' Upper-casing maps both cases to one word, so the spelling does not show case.
             ' Symbols have no entry and pass through as they are, so "Ba9!" reads "Bravo Alfa Nine
             ' !".
-            For Each c In randomString.ToString.ToUpper()
+            For Each c In randomString.ToUpper()
                 If Phonetic.ContainsKey(c) Then
                     PhoneticWord += Phonetic(c) + " "
                 Else
@@ -235,7 +235,7 @@ Public Class Form1
                 rng.GetBytes(buffer)
                 value = BitConverter.ToUInt32(buffer, 0)
             Loop While value >= limit
-            Return CInt(minValue + CLng(value Mod CULng(range)))
+            Return CInt(minValue + value Mod range)
         End Function
     End Class
 End Class
