@@ -18,7 +18,7 @@ Public Class FormTests
     Private Shared Function Spelled(password As String) As String
         Return String.Join(" ", password.Select(Function(c)
             If Char.IsDigit(c) Then Return Digits(AscW(c) - AscW("0"c))
-            If AscW(Char.ToUpper(c)) >= 65 AndAlso AscW(Char.ToUpper(c)) <= 90 Then Return Letters(AscW(Char.ToUpper(c)) - 65).Replace("-", " - ")
+            If Char.ToUpper(c) >= "A"c AndAlso Char.ToUpper(c) <= "Z"c Then Return Letters(AscW(Char.ToUpper(c)) - AscW("A"c)).Replace("-", " - ")
             Return c.ToString()
         End Function))
     End Function
